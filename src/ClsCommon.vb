@@ -93,7 +93,7 @@ Public Class ClsCommon
         ' The leading spaces before some elements are dropped on load because PreserveWhitespace
         ' defaults to False.
         oXml.LoadXml(xml)
-        oXml.Save(Application.StartupPath + "\ECUS5VNACCS.CONFIG")
+        oXml.Save(AppStartupPath + "\ECUS5VNACCS.CONFIG")
     End Sub
     Sub createFileConfigIfNotExists()
 

@@ -14,7 +14,7 @@ Public Class ClsLogin
             myMouseBusy(frmObj)
             ' Any open global connection is closed before the globals it is built from are
             ' changed.
-            If glbConn.State() = ConnectionState.Open Then glbConn.Close()
+            If glbConn IsNot Nothing AndAlso glbConn.State() = ConnectionState.Open Then glbConn.Close()
 
             If Trim(frmObj.txtServer.Text) = "" Then
                 myMouseFree(frmObj)

@@ -38,9 +38,9 @@ Module mdlSql
             glbConn = New SqlConnection
             ' Set ConnectionString property
             If isUseMaster = False Then
-                glbConn.ConnectionString = "User ID=" & glbDatabaseUser & ";Password =" & glbDatabasePassword & ";database=" & glbDatabaseName & ";server=" & glbDatabaseServer & ";Connection Reset=FALSE"
+                glbConn.ConnectionString = "User ID=" & glbDatabaseUser & ";Password =" & glbDatabasePassword & ";database=" & glbDatabaseName & ";server=" & glbDatabaseServer
             Else
-                glbConn.ConnectionString = "User ID=" & glbDatabaseUser & ";Password =" & glbDatabasePassword & ";database=master;server=" & glbDatabaseServer & ";Connection Reset=FALSE"
+                glbConn.ConnectionString = "User ID=" & glbDatabaseUser & ";Password =" & glbDatabasePassword & ";database=master;server=" & glbDatabaseServer
             End If
             ' Open connection
             glbConn.Open()
