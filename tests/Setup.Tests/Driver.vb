@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.IO.Compression
 Imports System.Net.Sockets
 Imports System.Reflection
 Imports System.Runtime.InteropServices
@@ -17,10 +18,13 @@ Public Class Driver
 
     Public ReadOnly Folder As String
     Private ReadOnly uiThread As Thread
+    Private ReadOnly main As Form
+    Private Shared ReadOnly seen As New HashSet(Of Form)
     Private Shared sqlServer As Process
 
     Public Sub New()
         StartSqlStandIn()
+        seen.Clear()
         Folder = Path.Combine(Path.GetTempPath(), "setup-test-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Folder)
         Setup.mdlSql.AppStartupPath = Folder
@@ -29,7 +33,7 @@ Public Class Driver
         uiThread.SetApartmentState(ApartmentState.STA)
         uiThread.IsBackground = True
         uiThread.Start()
-        WaitForm("frmSetup")
+        main = WaitForm("frmSetup")
     End Sub
 
     Public Shared ReadOnly Property StateFolder As String
@@ -69,6 +73,28 @@ Public Class Driver
         File.WriteAllText(Path.Combine(StateFolder, name, "password"), password)
     End Sub
 
+    ''' <summary>
+    ''' The databases that the stand-in has attached on an instance: name, crdate, data file, log file.
+    ''' </summary>
+    Public Shared Function Databases(ByVal instance As String) As String()()
+        Dim file As String = Path.Combine(StateFolder, instance, "databases")
+        If Not IO.File.Exists(file) Then Return New String()() {}
+        Return IO.File.ReadAllLines(file).Where(Function(l) l <> "").Select(Function(l) l.Split("|"c)).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Writes a backup file in the stand-in's format: per backup set, a file for each logical name.
+    ''' </summary>
+    Public Shared Sub WriteBackup(ByVal file As String, ByVal backupSet As Integer, ByVal data As String, ByVal log As String)
+        Using archive As ZipArchive = ZipFile.Open(file, ZipArchiveMode.Update)
+            For Each entry As String() In {New String() {"ECUS5VNACCS_Data", data}, New String() {"ECUS5VNACCS_Log", log}}
+                Using writer As New StreamWriter(archive.CreateEntry(backupSet & "/" & entry(0)).Open())
+                    writer.Write(entry(1))
+                End Using
+            Next
+        End Using
+    End Sub
+
     Public Shared Sub RemoveInstance(ByVal name As String)
         If Directory.Exists(Path.Combine(StateFolder, name)) Then Directory.Delete(Path.Combine(StateFolder, name), True)
     End Sub
@@ -97,14 +123,21 @@ Public Class Driver
         Loop
     End Function
 
+    Private Shared Function OpenForms() As List(Of Form)
+        Do
+            Try
+                Dim forms As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList()
+                SyncLock seen
+                    seen.UnionWith(forms)
+                End SyncLock
+                Return forms
+            Catch ex As InvalidOperationException
+            End Try
+        Loop
+    End Function
+
     Private Shared Function OpenForm(ByVal match As Func(Of Form, Boolean)) As Form
-        Try
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                If f.Visible AndAlso match(f) Then Return f
-            Next
-        Catch ex As InvalidOperationException
-        End Try
-        Return Nothing
+        Return OpenForms().FirstOrDefault(Function(f) f.Visible AndAlso match(f))
     End Function
 
     Public Function WaitForm(ByVal name As String) As Form
@@ -123,6 +156,13 @@ Public Class Driver
         control.BeginInvoke(New Action(Sub() onClick.Invoke(control, New Object() {EventArgs.Empty})))
     End Sub
 
+    ''' <summary>
+    ''' Runs a call on the program's UI thread without waiting, since it may open a modal window.
+    ''' </summary>
+    Public Sub Run(ByVal control As Control, ByVal action As Action)
+        control.BeginInvoke(action)
+    End Sub
+
     Public Sub Type(ByVal box As TextBox, ByVal text As String)
         box.Invoke(New Action(Sub() box.Text = text))
     End Sub
@@ -136,6 +176,28 @@ Public Class Driver
         box.Invoke(New Action(Sub() box.DialogResult = result))
         WaitFor(Function() Not box.Visible)
         Return text
+    End Function
+
+    ''' <summary>
+    ''' Waits for Mono's file dialog, types the file name into it and presses its Open button.
+    ''' </summary>
+    Public Sub PickFile(ByVal file As String)
+        Dim dialog As Form = WaitFor(Function() OpenForm(Function(f) f.GetType().Name = "DialogForm"))
+        Dim controls As List(Of Control) = AllControls(dialog)
+        Dim name As ComboBox = controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
+        Dim open As Button = controls.OfType(Of Button)().First(Function(b) b.Text.Contains("Open"))
+        dialog.Invoke(New Action(Sub() name.Text = file))
+        dialog.BeginInvoke(New Action(Sub() open.PerformClick()))
+        WaitFor(Function() Not dialog.Visible)
+    End Sub
+
+    Private Shared Function AllControls(ByVal parent As Control) As List(Of Control)
+        Dim list As New List(Of Control)
+        For Each c As Control In parent.Controls
+            list.Add(c)
+            list.AddRange(AllControls(c))
+        Next
+        Return list
     End Function
 
     Public Function Ended() As Boolean
@@ -153,20 +215,30 @@ Public Class Driver
     End Function
 
     ''' <summary>
-    ''' Closes the program's windows from the innermost out, until its UI thread ends.
+    ''' Closes the program's windows from the innermost out, disposes every form it made, which
+    ''' closing a modal window does not do, then closes frmSetup, which ends it. A form left undisposed
+    ''' would reach Mono's finalizers, which fail on Windows Forms and end the whole test run.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         For attempt As Integer = 1 To 40
-            If uiThread.Join(500) Then Exit For
-            Dim top As Form = Nothing
-            Try
-                For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                    If f.Visible Then top = f
-                Next
-            Catch ex As InvalidOperationException
-            End Try
-            If top IsNot Nothing Then top.BeginInvoke(New Action(Sub() top.Close()))
+            Dim top As Form = OpenForms().LastOrDefault(Function(f) f.Visible AndAlso f IsNot main)
+            If top Is Nothing Then Exit For
+            top.BeginInvoke(New Action(Sub() top.Close()))
+            WaitFor(Function() top.IsDisposed OrElse Not top.Visible)
         Next
+        If uiThread.IsAlive Then
+            main.Invoke(New Action(Sub()
+                                       Dim forms As Object = Setup.My.MyProject.Forms
+                                       For Each field As FieldInfo In forms.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance)
+                                           seen.Add(TryCast(field.GetValue(forms), Form))
+                                       Next
+                                       For Each f As Form In seen
+                                           If f IsNot Nothing AndAlso f IsNot main AndAlso Not f.IsDisposed Then f.Dispose()
+                                       Next
+                                   End Sub))
+            main.BeginInvoke(New Action(Sub() main.Close()))
+        End If
+        uiThread.Join(TimeSpan.FromSeconds(10))
         If Setup.mdlSql.glbConn IsNot Nothing Then Setup.mdlSql.glbConn.Close()
     End Sub
 End Class
