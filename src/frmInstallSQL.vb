@@ -80,7 +80,7 @@ Public Class frmInstallSQL
                 tmr.Stop()
                 myThread.Abort()
                 GC.Collect()
-                Me.Close()
+                Me.Invoke(New MethodInvoker(AddressOf Me.Close))
             Else
                 MsgBox(outKetQua)
             End If

@@ -173,7 +173,7 @@ Public Class DatabaseTests
             app.Click(form.PictureBox1)
             Dim restore As Setup.frmRestorData = app.WaitForm("frmRestorData")
             Assert.Contains(FormatDateTime(crdate, DateFormat.GeneralDate), restore.txtMess.Text)
-            restore.Invoke(New Action(Sub() restore.rdbAttack.Checked = True))
+            Driver.OnUi(restore, Sub() restore.rdbAttack.Checked = True)
             app.Click(restore.PictureBox2)
             app.PickFile(Path.Combine(old, "ECUS5VNACCS_data.mdf"))
             app.Click(restore.PictureBox3)

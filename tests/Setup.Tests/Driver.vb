@@ -24,6 +24,7 @@ Public Class Driver
 
     Public Sub New()
         StartSqlStandIn()
+        WaitFor(Function() OpenForm(Function(f) True) Is Nothing)
         seen.Clear()
         Folder = Path.Combine(Path.GetTempPath(), "setup-test-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Folder)
@@ -34,6 +35,10 @@ Public Class Driver
         uiThread.IsBackground = True
         uiThread.Start()
         main = WaitForm("frmSetup")
+        ' Run only once the message loop runs, that is after frmSetup_Load.
+        Dim loaded As New ManualResetEvent(False)
+        main.BeginInvoke(New Action(Sub() loaded.Set()))
+        loaded.WaitOne(TimeSpan.FromSeconds(20))
     End Sub
 
     Public Shared ReadOnly Property StateFolder As String
@@ -96,6 +101,7 @@ Public Class Driver
     End Sub
 
     Public Shared Sub RemoveInstance(ByVal name As String)
+        StartSqlStandIn()
         If Directory.Exists(Path.Combine(StateFolder, name)) Then Directory.Delete(Path.Combine(StateFolder, name), True)
     End Sub
 
@@ -108,7 +114,7 @@ Public Class Driver
     ''' Windows Forms controls fail at shutdown and would keep the process from ending.
     ''' </summary>
     Private Shared Sub EndRun(ByVal sender As Object, ByVal e As EventArgs)
-        sqlServer.Kill()
+        sqlServer?.Kill()
         Console.Out.Flush()
         ExitNow(Environment.ExitCode)
     End Sub
@@ -144,6 +150,10 @@ Public Class Driver
         Return WaitFor(Function() OpenForm(Function(f) f.Name = name))
     End Function
 
+    Public Function WaitFormOrNothing(ByVal name As String) As Form
+        Return OpenForm(Function(f) f.Name = name)
+    End Function
+
     Public Function IsOpen(ByVal name As String) As Boolean
         Return OpenForm(Function(f) f.Name = name) IsNot Nothing
     End Function
@@ -163,8 +173,16 @@ Public Class Driver
         control.BeginInvoke(action)
     End Sub
 
+    ''' <summary>
+    ''' Runs a call on the program's UI thread and waits for it (Mono's Invoke may run it on the
+    ''' caller's thread instead).
+    ''' </summary>
+    Public Shared Sub OnUi(ByVal control As Control, ByVal action As Action)
+        control.EndInvoke(control.BeginInvoke(action))
+    End Sub
+
     Public Sub Type(ByVal box As TextBox, ByVal text As String)
-        box.Invoke(New Action(Sub() box.Text = text))
+        OnUi(box, Sub() box.Text = text)
     End Sub
 
     ''' <summary>
@@ -173,7 +191,7 @@ Public Class Driver
     Public Function Answer(ByVal result As DialogResult) As String
         Dim box As Form = WaitFor(Function() OpenForm(Function(f) f.GetType().Name = "MessageBoxForm"))
         Dim text As String = CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
-        box.Invoke(New Action(Sub() box.DialogResult = result))
+        OnUi(box, Sub() box.DialogResult = result)
         WaitFor(Function() Not box.Visible)
         Return text
     End Function
@@ -186,7 +204,7 @@ Public Class Driver
         Dim controls As List(Of Control) = AllControls(dialog)
         Dim name As ComboBox = controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
         Dim open As Button = controls.OfType(Of Button)().First(Function(b) b.Text.Contains("Open"))
-        dialog.Invoke(New Action(Sub() name.Text = file))
+        OnUi(dialog, Sub() name.Text = file)
         dialog.BeginInvoke(New Action(Sub() open.PerformClick()))
         WaitFor(Function() Not dialog.Visible)
     End Sub
@@ -227,7 +245,7 @@ Public Class Driver
             WaitFor(Function() top.IsDisposed OrElse Not top.Visible)
         Next
         If uiThread.IsAlive Then
-            main.Invoke(New Action(Sub()
+            OnUi(main, Sub()
                                        Dim forms As Object = Setup.My.MyProject.Forms
                                        For Each field As FieldInfo In forms.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance)
                                            seen.Add(TryCast(field.GetValue(forms), Form))
@@ -235,7 +253,7 @@ Public Class Driver
                                        For Each f As Form In seen
                                            If f IsNot Nothing AndAlso f IsNot main AndAlso Not f.IsDisposed Then f.Dispose()
                                        Next
-                                   End Sub))
+                                   End Sub)
             main.BeginInvoke(New Action(Sub() main.Close()))
         End If
         uiThread.Join(TimeSpan.FromSeconds(10))
