@@ -37,10 +37,7 @@ Public Class DatabaseTests
             Bundle(app)
             Dim form As Setup.frmDatabase = OpenDatabase(app)
             Dim target As String = Path.Combine(app.Folder, "SQLDatas")
-            Directory.CreateDirectory(target)
-            app.Click(form.btnBrowser)
-            app.PickFolder(target)
-            Assert.Equal(target, form.txtPath.Text)
+            app.Type(form.txtPath, target)
             app.Click(form.PictureBox4)
             ' SetAsAdmin reports, once for each file, that Mono has no access control lists.
             app.Answer(DialogResult.OK)

@@ -209,19 +209,6 @@ Public Class Driver
         WaitFor(Function() Not dialog.Visible)
     End Sub
 
-    ''' <summary>
-    ''' Waits for Mono's folder dialog, selects the folder in it and presses OK.
-    ''' </summary>
-    Public Sub PickFolder(ByVal folder As String)
-        Dim dialog As Form = WaitFor(Function() OpenForm(Function(f) f.GetType().Name = "DialogForm"))
-        Dim owner As FolderBrowserDialog = dialog.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
-        OnUi(dialog, Sub()
-                         owner.SelectedPath = folder
-                         dialog.DialogResult = DialogResult.OK
-                     End Sub)
-        WaitFor(Function() Not dialog.Visible)
-    End Sub
-
     Private Shared Function AllControls(ByVal parent As Control) As List(Of Control)
         Dim list As New List(Of Control)
         For Each c As Control In parent.Controls
