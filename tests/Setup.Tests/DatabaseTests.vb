@@ -143,7 +143,7 @@ Public Class DatabaseTests
 
             app.Click(restore.PictureBox1)
             app.PickFile(backup)
-            Assert.Equal(backup, restore.txtFileBackup.Text)
+            Driver.WaitFor(Function() restore.txtFileBackup.Text = backup)
             Dim target As String = Path.Combine(app.Folder, "Restored")
             Directory.CreateDirectory(target)
             File.WriteAllText(Path.Combine(target, "ECUS5VNACCS_data.mdf"), "in the way")
