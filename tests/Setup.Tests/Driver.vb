@@ -191,8 +191,7 @@ Public Class Driver
     Public Function Answer(ByVal result As DialogResult) As String
         Dim box As Form = WaitFor(Function() OpenForm(Function(f) f.GetType().Name = "MessageBoxForm"))
         Dim text As String = CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
-        OnUi(box, Sub() box.DialogResult = result)
-        WaitFor(Function() Not box.Visible)
+        Close(box, Sub() box.DialogResult = result)
         Return text
     End Function
 
@@ -204,9 +203,26 @@ Public Class Driver
         Dim controls As List(Of Control) = AllControls(dialog)
         Dim name As ComboBox = controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
         Dim open As Button = controls.OfType(Of Button)().First(Function(b) b.Text.Contains("Open"))
-        OnUi(dialog, Sub() name.Text = file)
-        dialog.BeginInvoke(New Action(Sub() open.PerformClick()))
-        WaitFor(Function() Not dialog.Visible)
+        Close(dialog, Sub()
+                          name.Text = file
+                          open.PerformClick()
+                      End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Answers a modal window until it closes: an answer given while Mono is still showing it, before
+    ''' its modal loop starts, is lost.
+    ''' </summary>
+    Private Shared Sub Close(ByVal dialog As Form, ByVal answer As Action)
+        For attempt As Integer = 1 To 20
+            OnUi(dialog, answer)
+            Dim until As DateTime = DateTime.Now.AddSeconds(1)
+            While dialog.Visible AndAlso DateTime.Now < until
+                Thread.Sleep(50)
+            End While
+            If Not dialog.Visible Then Return
+        Next
+        Throw New TimeoutException("The window did not close.")
     End Sub
 
     Private Shared Function AllControls(ByVal parent As Control) As List(Of Control)
