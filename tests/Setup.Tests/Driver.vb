@@ -146,16 +146,16 @@ Public Class Driver
         Return OpenForms().FirstOrDefault(Function(f) f.Visible AndAlso match(f))
     End Function
 
-    Public Function WaitForm(ByVal name As String) As Form
-        Return WaitFor(Function() OpenForm(Function(f) f.Name = name))
-    End Function
-
-    Public Function WaitFormOrNothing(ByVal name As String) As Form
+    Public Function FindForm(ByVal name As String) As Form
         Return OpenForm(Function(f) f.Name = name)
     End Function
 
+    Public Function WaitForm(ByVal name As String) As Form
+        Return WaitFor(Function() FindForm(name))
+    End Function
+
     Public Function IsOpen(ByVal name As String) As Boolean
-        Return OpenForm(Function(f) f.Name = name) IsNot Nothing
+        Return FindForm(name) IsNot Nothing
     End Function
 
     ''' <summary>

@@ -29,7 +29,7 @@ Public Class InstallTests
                 Dim login As Setup.frmLogin = Driver.WaitFor(Function()
                                                                   statuses.Add(install.lblStatus.Text)
                                                                   progress = Math.Max(progress, install.pgbStatus.Value)
-                                                                  Return TryCast(app.WaitFormOrNothing("frmLogin"), Setup.frmLogin)
+                                                                  Return TryCast(app.FindForm("frmLogin"), Setup.frmLogin)
                                                               End Function)
                 Assert.True(progress > 0)
                 Assert.True(statuses.Count > 1)
