@@ -4,8 +4,7 @@ Public Class ClsCommon
     Public Key_MADNCurr As String = "0100000000"
     'Add Controll String to file config
     Public Sub writeToFileConfig(ByVal oXml As XmlDocument, ByVal nameNode As String, ByVal valueNode As String)
-        ' Any exception is caught and dropped, so the caller cannot tell whether the value was
-        ' saved.
+        ' Any exception is passed on, so the caller can tell that the value was not saved.
         Try
             Dim oXmlNode As XmlNode
             oXmlNode = oXml.SelectSingleNode(nameNode)
@@ -35,6 +34,7 @@ Public Class ClsCommon
                 oXml.Save(AppStartupPath + "\ECUS5VNACCS.CONFIG")
             End If
         Catch ex As Exception
+            Throw ex
         End Try
     End Sub
     Sub CreateEUCSConfig()

@@ -15,8 +15,8 @@ Public Class ClsDatabase
 
 #Region "Procedure-Funtion xu ly"
     ''' <summary>
-    ''' Returns True only when sysdatabases holds a row named ECUS5VNACCS. On any error it returns
-    ''' False, the default Boolean, so a failed query looks the same as "not found".
+    ''' Returns True only when sysdatabases holds a row named ECUS5VNACCS. On any error it shows the
+    ''' error and returns False, the default Boolean.
     ''' </summary>
     Public Shared Function CheckECUSExist() As Boolean
         Dim result As Boolean = False
@@ -54,6 +54,7 @@ Public Class ClsDatabase
             End If
             Return result
         Catch ex As Exception
+            MsgBox("Có lỗi: " & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Information, "CheckECUSExist")
         End Try
     End Function
 #End Region
@@ -61,10 +62,11 @@ Public Class ClsDatabase
 #Region "Event xu ly"
     ''' <summary>
     ''' Order matters: the user confirms, the files are copied, the old database is detached, and
-    ''' only then are the new files attached.
+    ''' only then are the new files attached. Files that are replaced are first released by the detach.
     ''' </summary>
     Public Sub CreateData()
         Try
+            IsECUSExist = CheckECUSExist()
             If IsECUSExist = True Then
                 Dim Answer As MsgBoxResult
                 Answer = MsgBox("CSDL ECUS5VNACCS đã có bạn có chắc chắn muốn tạo lại không? ", MsgBoxStyle.Information + MsgBoxStyle.YesNo, "Thông báo")
@@ -163,6 +165,11 @@ Public Class ClsDatabase
                 Answer = MsgBox("Chú ý:" & vbCrLf & "Kiểm tra thấy thư mục:""" & My.Forms.frmDatabase.txtPath.Text & """ đã có file CSDL" & vbCrLf & "Bạn có muốn tạo mới CSDL từ file đã có trong thư mục """ & My.Forms.frmDatabase.txtPath.Text & """ không?" & Chr(13) & "Chọn [Yes] Để khôi phục CSDL" & Chr(13) & "Chọn [No] Để tạo mới CSDL " & Chr(13) & "Chọn [Cancel] Để bỏ qua thao tác", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + vbAbortRetryIgnore, "Thông báo")
 
                 If Answer = vbNo Then
+                    ' The server holds the files of the attached database open, so it lets them go first.
+                    If IsECUSExist = True Then
+                        SQLExecuteSQL("ALTER DATABASE ECUS5VNACCS SET SINGLE_USER WITH ROLLBACK IMMEDIATE EXEC sp_detach_db @dbname = 'ECUS5VNACCS',@skipchecks = 'true'")
+                        IsECUSExist = False
+                    End If
                     If System.IO.File.Exists(PathDataMDF) Then System.IO.File.Delete(PathDataMDF)
                     If System.IO.File.Exists(PathDataLDF) Then System.IO.File.Delete(PathDataLDF)
                     System.IO.File.Copy(AppStartupPath & "\" & "Data" & "\" & FileMDF, PathDataMDF, True)
@@ -207,13 +214,14 @@ Public Class ClsDatabase
         End Try
     End Sub
     ''' <summary>
-    ''' Gives Everyone full control, inherited by child folders and files, then takes the Delete and
-    ''' DeleteSubdirectoriesAndFiles rights back out of that rule set before it is applied.
+    ''' Gives the SERVICE group (every service, so the SQL Server service that attaches the files) full control,
+    ''' inherited by child folders and files, then takes the Delete and DeleteSubdirectoriesAndFiles
+    ''' rights back out of that rule set before it is applied.
     ''' </summary>
     Sub SetAsAdmin(ByVal FileName As String)
         Try
             Dim fileDirectory As String = FileName
-            Dim userAccount As String = "Everyone"
+            Dim userAccount As IdentityReference = New SecurityIdentifier(WellKnownSidType.ServiceSid, Nothing)
             Dim dInfo As New DirectoryInfo(fileDirectory)
             Dim dSecurity As New DirectorySecurity
             dSecurity.AddAccessRule(New FileSystemAccessRule(userAccount, FileSystemRights.FullControl, InheritanceFlags.ContainerInherit Or InheritanceFlags.ObjectInherit, PropagationFlags.None, AccessControlType.Allow))

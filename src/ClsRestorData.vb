@@ -19,7 +19,7 @@ Public Class ClsRestorData
         rdbBackupCheck()
         rdbAttackCheck()
 
-        ' Read once at load. CreateData relies on this cached value to decide whether to detach
+        ' Read at load for txtMess. CreateData reads it again before it decides whether to detach
         ' first.
         IsECUSExist = CheckECUSExist()
     End Sub
@@ -125,14 +125,15 @@ Public Class ClsRestorData
         Dim CoppyOK As Boolean = False
         Try
             CreateFolder(frmRestorData.txtPathData.Text)
-            ' If the chosen data file already sits at the target path, both copies are skipped and
-            ' the function reports success.
+            ' A chosen file that already sits at its target path is not copied; the other one still is.
             If UCase(frmRestorData.txtFileData.Text) = UCase(frmRestorData.txtPathData.Text & "\ECUS5VNACCS_data.mdf") Then
+                If UCase(frmRestorData.txtFileLog.Text) <> UCase(frmRestorData.txtPathData.Text & "\ECUS5VNACCS_log.LDF") Then File.Copy(frmRestorData.txtFileLog.Text, frmRestorData.txtPathData.Text & "\ECUS5VNACCS_log.LDF", True)
                 CoppyOK = True
                 CopyFile = CoppyOK
                 Exit Function
             End If
             If UCase(frmRestorData.txtFileLog.Text) = UCase(frmRestorData.txtPathData.Text & "\ECUS5VNACCS_log.LDF") Then
+                File.Copy(frmRestorData.txtFileData.Text, frmRestorData.txtPathData.Text & "\ECUS5VNACCS_data.mdf", True)
                 CoppyOK = True
                 CopyFile = CoppyOK
                 Exit Function
@@ -207,6 +208,7 @@ Public Class ClsRestorData
             End If
 
             Dim rtn As MsgBoxResult
+            IsECUSExist = CheckECUSExist()
             If IsECUSExist = True Then
                 rtn = MsgBox("CSDL ECUS5VNACCS đã có bạn có chắc chắn muốn tạo lại không?", MsgBoxStyle.YesNo + MsgBoxStyle.Information, "Thông báo")
                 If rtn = MsgBoxResult.No Then
@@ -214,19 +216,27 @@ Public Class ClsRestorData
                 End If
             End If
             myMouseBusy(frmRestorData)
+            Dim oldFiles As DataTable = Nothing
             If IsECUSExist = True Then
                 ' Detaching first releases the server's hold on the files so they can be
-                ' overwritten, and frees the name for the attach below.
+                ' overwritten, and frees the name for the attach below. The old files are noted
+                ' (data file first) so that the old database can be attached again if that fails.
+                oldFiles = SQLOpenDataSet("Select physical_name From sys.master_files Where database_id = DB_ID('ECUS5VNACCS') Order By type", "FILES").Tables(0)
                 strSQL = "EXEC sp_detach_db @dbname = 'ECUS5VNACCS'"
                 SQLExecuteSQL(strSQL)
             End If
-            ' The cursor must be freed here because CopyFile reports its own error and does not
-            ' throw.
+            ' The cursor must be freed here because CopyFile and AttackData report their own
+            ' errors and do not throw.
             If CopyFile() = False Then
+                If oldFiles IsNot Nothing Then AttackData("ECUS5VNACCS", oldFiles.Rows(0)(0), oldFiles.Rows(1)(0))
                 myMouseFree(frmRestorData)
                 Exit Sub
             End If
-            AttackData("ECUS5VNACCS", frmRestorData.txtPathData.Text & "\ECUS5VNACCS_data.mdf", frmRestorData.txtPathData.Text & "\ECUS5VNACCS_log.ldf")
+            If AttackData("ECUS5VNACCS", frmRestorData.txtPathData.Text & "\ECUS5VNACCS_data.mdf", frmRestorData.txtPathData.Text & "\ECUS5VNACCS_log.ldf") = False Then
+                If oldFiles IsNot Nothing Then AttackData("ECUS5VNACCS", oldFiles.Rows(0)(0), oldFiles.Rows(1)(0))
+                myMouseFree(frmRestorData)
+                Exit Sub
+            End If
             myMouseFree(frmRestorData)
             MsgBox("Đã tạo xong CSDL ECUS5VNACCS", MsgBoxStyle.Information, "Thông báo")
             frmRestorData.Close()

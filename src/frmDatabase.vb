@@ -17,7 +17,9 @@ Public Class frmDatabase
     Private Sub Load_Bg()
         Try
             ' Any exception in this check is swallowed, and the background stays as it was.
-            Dim tblCheck As DataTable = SQLOpenDataSet("SELECT * FROM SysDatabases WHERE name='ECUS5VNACCS'", "LIST_DB").Tables(0)
+            Dim dsCheck As DataSet = SQLOpenDataSet("SELECT * FROM SysDatabases WHERE name='ECUS5VNACCS'", "LIST_DB")
+            Dim tblCheck As DataTable = Nothing
+            If dsCheck IsNot Nothing AndAlso dsCheck.Tables.Count > 0 Then tblCheck = dsCheck.Tables(0)
             If tblCheck Is Nothing Then
                 MsgBox("Không lấy được dữ liệu thông tin CSDL. Kiểm tra chuỗi kết nối.")
             Else
@@ -70,7 +72,13 @@ Public Class frmDatabase
     Private Sub frmDatabase_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' This works only because KeyPreview is True, so the form sees F1 before the focused
         ' control does.
-        If e.KeyCode = Keys.F1 Then Process.Start(AppStartupPath & "\HuongDanCaiDat.doc")
+        If e.KeyCode = Keys.F1 Then
+            If Not FileIO.FileSystem.FileExists(AppStartupPath & "\HuongDanCaiDat.doc") Then
+                MsgBox("Không tồn tại file hướng dẫn tại đường dẫn: " & AppStartupPath & "\HuongDanCaiDat.doc")
+            Else
+                Process.Start(AppStartupPath & "\HuongDanCaiDat.doc")
+            End If
+        End If
     End Sub
     Public Sub RestoreFromFileBackup()
         Try

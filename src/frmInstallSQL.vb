@@ -25,6 +25,7 @@ Public Class frmInstallSQL
     End Sub
     Private Sub eDownloadCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
         Try
+            CType(sender, WebClient).Dispose()
             If Not FileIO.FileSystem.FileExists(AppStartupPath & "\SQLEXPR_x86_SP2_R2.exe") Then
                 lblStatus.Text = "Tải bộ cài không thành công."
                 lblStatus.ForeColor = Color.Red
@@ -76,7 +77,7 @@ Public Class frmInstallSQL
                 glbDatabaseName = "ECUS5VNACCS"
                 glbDatabaseServer = My.Computer.Name & "\" & InstanceName
                 glbDatabaseUser = "sa"
-                glbDatabasePassword = "<sa-password>"
+                glbDatabasePassword = My.Settings.SaPassword
                 tmr.Stop()
                 myThread.Abort()
                 GC.Collect()
@@ -137,7 +138,7 @@ Public Class frmInstallSQL
             bgw_CaiSQL.WorkerSupportsCancellation = True
             bgw_CaiSQL.RunWorkerAsync()
         Catch ex As Exception
-            Throw ex
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub tmr_Elapsed(ByVal sender As Object, ByVal e As ElapsedEventArgs)
@@ -164,6 +165,7 @@ Public Class frmInstallSQL
     End Sub
 
     Private Sub frmInstallSQL_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        tmr.Dispose()
         If isTaoDB = True Then
             frmDatabase.Show()
         ElseIf isCaiDatThanhCong = True Then

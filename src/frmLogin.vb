@@ -9,7 +9,11 @@ Public Class frmLogin
     Private Sub frmLogin_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
             Dim dsA As String = AppStartupPath & "\HuongDanCaiDat.doc"
-            Process.Start(dsA)
+            If Not FileIO.FileSystem.FileExists(dsA) Then
+                MsgBox("Không tồn tại file hướng dẫn tại đường dẫn: " & dsA)
+            Else
+                Process.Start(dsA)
+            End If
         End If
     End Sub
 
@@ -44,15 +48,19 @@ Public Class frmLogin
     ''' is not there.
     ''' </summary>
     Private Sub PictureBox4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox4.Click
-        Dim objCommon As New ClsCommon
-        objCommon.createFileConfigIfNotExists()
-        Dim oXml As New XmlDocument
-        oXml.Load(AppStartupPath & "\ECUS5VNACCS.CONFIG")
-        objCommon.writeToFileConfig(oXml, "Root/Login/DBServerName", Me.txtServer.Text)
-        objCommon.writeToFileConfig(oXml, "Root/Login/DataBaseName", Me.txtDatabase.Text)
-        objCommon.writeToFileConfig(oXml, "Root/Login/gsUserName", Me.txtUserName.Text)
-        objCommon.writeToFileConfig(oXml, "Root/Login/txtDatabasePassword", Me.txtPass.Text)
-        MsgBox("Đã xuất file cấu hình " & AppStartupPath & "\ECUS5VNACCS.CONFIG", MsgBoxStyle.Information, "Thông báo")
+        Try
+            Dim objCommon As New ClsCommon
+            objCommon.createFileConfigIfNotExists()
+            Dim oXml As New XmlDocument
+            oXml.Load(AppStartupPath & "\ECUS5VNACCS.CONFIG")
+            objCommon.writeToFileConfig(oXml, "Root/Login/DBServerName", Me.txtServer.Text)
+            objCommon.writeToFileConfig(oXml, "Root/Login/DataBaseName", Me.txtDatabase.Text)
+            objCommon.writeToFileConfig(oXml, "Root/Login/gsUserName", Me.txtUserName.Text)
+            objCommon.writeToFileConfig(oXml, "Root/Login/txtDatabasePassword", Me.txtPass.Text)
+            MsgBox("Đã xuất file cấu hình " & AppStartupPath & "\ECUS5VNACCS.CONFIG", MsgBoxStyle.Information, "Thông báo")
+        Catch ex As Exception
+            MsgBox("Không xuất được file cấu hình " & AppStartupPath & "\ECUS5VNACCS.CONFIG" & vbCrLf & ex.Message, MsgBoxStyle.Information, "Thông báo")
+        End Try
     End Sub
 
     Private Sub frmLogin_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed

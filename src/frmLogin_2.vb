@@ -16,7 +16,11 @@ Public Class frmLogin_2
         If e.KeyCode = Keys.F1 Then
             ' Process.Start opens the guide with whatever program is associated with .doc files.
             Dim dsA As String = AppStartupPath & "\HuongDanCaiDat.doc"
-            Process.Start(dsA)
+            If Not FileIO.FileSystem.FileExists(dsA) Then
+                MsgBox("Không tồn tại file hướng dẫn tại đường dẫn: " & dsA)
+            Else
+                Process.Start(dsA)
+            End If
         End If
     End Sub
 

@@ -136,7 +136,7 @@ Public Class frmSetup
         ' F1 reaches this handler even when a picture box has focus because the designer sets
         ' KeyPreview = True.
         If e.KeyCode = Keys.F1 Then
-            System.Diagnostics.Process.Start(AppStartupPath & "\HuongDanCaiDat.doc")
+            PictureBox4_Click(sender, e)
         End If
     End Sub
 End Class

@@ -182,7 +182,7 @@ Module mdlSql
         If clsSQL.CheckServiceExist(InstanceName, glbDatabaseServer) = True Then
             glbDatabaseUser = "sa"
             glbDatabaseName = "ECUS5VNACCS"
-            glbDatabasePassword = "<sa-password>"
+            glbDatabasePassword = My.Settings.SaPassword
         Else
             glbDatabaseUser = "sa"
             glbDatabaseName = "master"

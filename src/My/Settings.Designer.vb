@@ -42,6 +42,15 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("<sa-password>")>  _
+        Public ReadOnly Property SaPassword() As String
+            Get
+                Return CType(Me("SaPassword"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

@@ -164,7 +164,7 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub RestoreFormShowsTheExistingDatabaseAndAttachesTheChosenFilesInItsPlace()
+    Public Sub RestoreFormAttachesTheChosenFilesInPlaceOfTheExistingDatabaseOrKeepsItWhenThatFails()
         Driver.StartSqlStandIn()
         Using app As New Driver()
             Dim old As String = Path.Combine(app.Folder, "Old")
@@ -174,11 +174,33 @@ Public Class DatabaseTests
             Dim restore As Setup.frmRestorData = app.WaitForm("frmRestorData")
             Assert.Contains(FormatDateTime(crdate, DateFormat.GeneralDate), restore.txtMess.Text)
             Driver.OnUi(restore, Sub() restore.rdbAttack.Checked = True)
+            Dim oldMdf As String = old & "\ECUS5VNACCS_data.mdf"
+
+            ' A data file already in the folder without its log file: the attach fails, and the old
+            ' database is attached again.
+            Dim target As String = Path.Combine(app.Folder, "New")
+            Directory.CreateDirectory(target)
+            File.WriteAllText(Path.Combine(target, "ECUS5VNACCS_data.mdf"), "new data")
+            app.Type(restore.txtFileData, target & "\ECUS5VNACCS_data.mdf")
+            app.Type(restore.txtFileLog, target & "\ECUS5VNACCS_log.ldf")
+            app.Type(restore.txtPathData, target)
+            app.Click(restore.PictureBox4)
+            app.Answer(DialogResult.Yes)
+            Assert.Contains("Unable to open the physical file", app.Answer(DialogResult.OK))
+            Assert.StartsWith("Có lỗi khi thực hiện Attach", app.Answer(DialogResult.OK))
+            Assert.Equal(oldMdf, Driver.WaitFor(Function() Driver.Databases("MSSQLSERVER").SingleOrDefault())(2))
+
             app.Click(restore.PictureBox2)
             app.PickFile(Path.Combine(old, "ECUS5VNACCS_data.mdf"))
             app.Click(restore.PictureBox3)
             app.PickFile(Path.Combine(old, "ECUS5VNACCS_log.ldf"))
-            Dim target As String = Path.Combine(app.Folder, "New")
+            ' A folder that cannot be made: the copy fails, and the old database is attached again.
+            app.Type(restore.txtPathData, "/proc/none")
+            app.Click(restore.PictureBox4)
+            app.Answer(DialogResult.Yes)
+            Assert.StartsWith("Có lỗi khi thực hiện Coppy File", app.Answer(DialogResult.OK))
+            Assert.Equal(oldMdf, Driver.WaitFor(Function() Driver.Databases("MSSQLSERVER").SingleOrDefault())(2))
+
             app.Type(restore.txtPathData, target)
             app.Click(restore.PictureBox4)
             Assert.StartsWith("CSDL ECUS5VNACCS đã có", app.Answer(DialogResult.Yes))

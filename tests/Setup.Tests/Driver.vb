@@ -167,6 +167,14 @@ Public Class Driver
     End Sub
 
     ''' <summary>
+    ''' Presses a key on a form (whose KeyPreview passes it on) without waiting.
+    ''' </summary>
+    Public Sub Press(ByVal form As Form, ByVal key As Keys)
+        Dim onKeyDown As MethodInfo = GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance)
+        form.BeginInvoke(New Action(Sub() onKeyDown.Invoke(form, New Object() {New KeyEventArgs(key)})))
+    End Sub
+
+    ''' <summary>
     ''' Runs a call on the program's UI thread without waiting, since it may open a modal window.
     ''' </summary>
     Public Sub Run(ByVal control As Control, ByVal action As Action)

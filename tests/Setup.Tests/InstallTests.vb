@@ -97,7 +97,13 @@ Public Class InstallTests
                 Assert.Equal("<sa-password>", Setup.mdlSql.glbDatabasePassword)
                 Assert.Equal("sa", Setup.mdlSql.glbDatabaseUser)
             End Using
+            ' The instance's password comes from the program's settings.
+            Setup.My.MySettings.Default("SaPassword") = "changed password"
+            Using app As New Driver()
+                Assert.Equal("changed password", Setup.mdlSql.glbDatabasePassword)
+            End Using
         Finally
+            Setup.My.MySettings.Default.Reload()
             Driver.RemoveInstance(Setup.mdlSql.InstanceName)
         End Try
     End Sub

@@ -14,10 +14,12 @@ Public Class SetupTests
     End Sub
 
     <Fact>
-    Public Sub GuideButtonTellsOfAMissingGuideAndHandsAPresentOneOn()
+    Public Sub GuideButtonAndF1TellOfAMissingGuideAndTheButtonHandsAPresentOneOn()
         Using app As New Driver()
             Dim main As Setup.frmSetup = app.WaitForm("frmSetup")
             app.Click(main.PictureBox4)
+            Assert.Contains("HuongDanCaiDat.doc", app.Answer(DialogResult.OK))
+            app.Press(main, Keys.F1)
             Assert.Contains("HuongDanCaiDat.doc", app.Answer(DialogResult.OK))
 
             ' Mono runs an executable file directly, so a recording guide shows what was handed on.
