@@ -227,12 +227,7 @@ Public Class ClsRestorData
             End If
             ' The cursor must be freed here because CopyFile and AttackData report their own
             ' errors and do not throw.
-            If CopyFile() = False Then
-                If oldFiles IsNot Nothing Then AttackData("ECUS5VNACCS", oldFiles.Rows(0)(0), oldFiles.Rows(1)(0))
-                myMouseFree(frmRestorData)
-                Exit Sub
-            End If
-            If AttackData("ECUS5VNACCS", frmRestorData.txtPathData.Text & "\ECUS5VNACCS_data.mdf", frmRestorData.txtPathData.Text & "\ECUS5VNACCS_log.ldf") = False Then
+            If CopyFile() = False OrElse AttackData("ECUS5VNACCS", frmRestorData.txtPathData.Text & "\ECUS5VNACCS_data.mdf", frmRestorData.txtPathData.Text & "\ECUS5VNACCS_log.ldf") = False Then
                 If oldFiles IsNot Nothing Then AttackData("ECUS5VNACCS", oldFiles.Rows(0)(0), oldFiles.Rows(1)(0))
                 myMouseFree(frmRestorData)
                 Exit Sub

@@ -72,13 +72,7 @@ Public Class frmDatabase
     Private Sub frmDatabase_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' This works only because KeyPreview is True, so the form sees F1 before the focused
         ' control does.
-        If e.KeyCode = Keys.F1 Then
-            If Not FileIO.FileSystem.FileExists(AppStartupPath & "\HuongDanCaiDat.doc") Then
-                MsgBox("Không tồn tại file hướng dẫn tại đường dẫn: " & AppStartupPath & "\HuongDanCaiDat.doc")
-            Else
-                Process.Start(AppStartupPath & "\HuongDanCaiDat.doc")
-            End If
-        End If
+        If e.KeyCode = Keys.F1 Then OpenGuide()
     End Sub
     Public Sub RestoreFromFileBackup()
         Try

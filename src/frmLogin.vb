@@ -8,12 +8,7 @@ Public Class frmLogin
     ''' </summary>
     Private Sub frmLogin_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
-            Dim dsA As String = AppStartupPath & "\HuongDanCaiDat.doc"
-            If Not FileIO.FileSystem.FileExists(dsA) Then
-                MsgBox("Không tồn tại file hướng dẫn tại đường dẫn: " & dsA)
-            Else
-                Process.Start(dsA)
-            End If
+            OpenGuide()
         End If
     End Sub
 

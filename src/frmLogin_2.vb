@@ -14,13 +14,7 @@ Public Class frmLogin_2
     ''' </summary>
     Private Sub frmLogin_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
-            ' Process.Start opens the guide with whatever program is associated with .doc files.
-            Dim dsA As String = AppStartupPath & "\HuongDanCaiDat.doc"
-            If Not FileIO.FileSystem.FileExists(dsA) Then
-                MsgBox("Không tồn tại file hướng dẫn tại đường dẫn: " & dsA)
-            Else
-                Process.Start(dsA)
-            End If
+            OpenGuide()
         End If
     End Sub
 

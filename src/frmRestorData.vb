@@ -142,11 +142,7 @@ Public Class frmRestorData
         ' KeyPreview is set in the designer, so F1 reaches the form even when a child control has
         ' focus.
         If e.KeyCode = Keys.F1 Then
-            If Not FileIO.FileSystem.FileExists(AppStartupPath & "\HuongDanCaiDat.doc") Then
-                MsgBox("Không tồn tại file hướng dẫn tại đường dẫn: " & AppStartupPath & "\HuongDanCaiDat.doc")
-            Else
-                System.Diagnostics.Process.Start(AppStartupPath & "\HuongDanCaiDat.doc")
-            End If
+            OpenGuide()
         End If
     End Sub
 End Class

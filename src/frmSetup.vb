@@ -110,13 +110,7 @@ Public Class frmSetup
         objForm.Run_ECUS5VNACCS()
     End Sub
     Private Sub PictureBox4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox4.Click
-        ' The guide is opened only if the file exists; otherwise the missing path is shown to the
-        ' user.
-        If Not FileIO.FileSystem.FileExists(AppStartupPath & "\HuongDanCaiDat.doc") Then
-            MsgBox("Không tồn tại file hướng dẫn tại đường dẫn: " & AppStartupPath & "\HuongDanCaiDat.doc")
-        Else
-            System.Diagnostics.Process.Start(AppStartupPath & "\HuongDanCaiDat.doc")
-        End If
+        OpenGuide()
     End Sub
 
     Private Sub PictureBox5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox5.Click
@@ -136,7 +130,7 @@ Public Class frmSetup
         ' F1 reaches this handler even when a picture box has focus because the designer sets
         ' KeyPreview = True.
         If e.KeyCode = Keys.F1 Then
-            PictureBox4_Click(sender, e)
+            OpenGuide()
         End If
     End Sub
 End Class

@@ -192,6 +192,18 @@ Module mdlSql
 
     End Sub
 
+    ''' <summary>
+    ''' Opens the installation guide with whatever program is associated with .doc files, only if the
+    ''' file exists; otherwise the missing path is shown to the user.
+    ''' </summary>
+    Public Sub OpenGuide()
+        If Not FileIO.FileSystem.FileExists(AppStartupPath & "\HuongDanCaiDat.doc") Then
+            MsgBox("Không tồn tại file hướng dẫn tại đường dẫn: " & AppStartupPath & "\HuongDanCaiDat.doc")
+        Else
+            System.Diagnostics.Process.Start(AppStartupPath & "\HuongDanCaiDat.doc")
+        End If
+    End Sub
+
     ' Set forms to default cursor
     Public Sub myMouseFree(ByVal frmForm As Form)
         frmForm.Cursor = Cursors.Default
