@@ -88,7 +88,7 @@ Public Class ClsDatabase
                 strSQL = "ALTER DATABASE ECUS5VNACCS SET SINGLE_USER WITH ROLLBACK IMMEDIATE EXEC sp_detach_db @dbname = 'ECUS5VNACCS',@skipchecks = 'true'"
                 SQLExecuteSQL(strSQL)
             End If
-            If AttackData("ECUS5VNACCS", PathDataMDF, PathDataLDF) = True Then
+            If AttachData("ECUS5VNACCS", PathDataMDF, PathDataLDF) = True Then
                 ' The chosen folder is saved only after the attach succeeds.
                 PathData = My.Forms.frmDatabase.txtPath.Text
                 myMouseFree(My.Forms.frmDatabase)
@@ -109,7 +109,7 @@ Public Class ClsDatabase
     ''' Returns True only if the attach statement raised no error. It returns False even if showing
     ''' the error message itself fails.
     ''' </summary>
-    Private Function AttackData(ByVal DataName As String, ByVal PathMDF As String, ByVal PathLDF As String) As Boolean
+    Private Function AttachData(ByVal DataName As String, ByVal PathMDF As String, ByVal PathLDF As String) As Boolean
         Try
             ' Quotes are doubled so names with an apostrophe stay inside the N'...' literals, e.g.
             ' D:\O'Hara becomes N'D:\O''Hara\...'.

@@ -15,15 +15,15 @@ Public Class ClsRestorData
     Public Sub Form_Load()
         frmRestorData.txtPathData.Text = PathData
         frmRestorData.rdbBackup.Checked = True
-        frmRestorData.rdbAttack.Checked = False
+        frmRestorData.rdbAttach.Checked = False
         rdbBackupCheck()
-        rdbAttackCheck()
+        rdbAttachCheck()
 
         ' Read at load for txtMess. CreateData reads it again before it decides whether to detach
         ' first.
         IsECUSExist = CheckECUSExist()
     End Sub
-    Public Sub rdbAttackCheck()
+    Public Sub rdbAttachCheck()
         ' Checked = 0 holds when backup is unchecked. Both handlers enable the same set for the
         ' same choice, so either may run on a change.
         If frmRestorData.rdbBackup.Checked = 0 Then
@@ -31,26 +31,26 @@ Public Class ClsRestorData
             frmRestorData.cmbBackup.Enabled = False
             frmRestorData.txtFileData.Enabled = True
             frmRestorData.txtFileLog.Enabled = True
-            frmRestorData.cmbAttack.Enabled = True
+            frmRestorData.cmbAttach.Enabled = True
         Else
             frmRestorData.txtFileBackup.Enabled = True
             frmRestorData.cmbBackup.Enabled = True
             frmRestorData.txtFileData.Enabled = False
             frmRestorData.txtFileLog.Enabled = False
-            frmRestorData.cmbAttack.Enabled = False
+            frmRestorData.cmbAttach.Enabled = False
         End If
     End Sub
     Public Sub rdbBackupCheck()
-        If frmRestorData.rdbAttack.Checked = 0 Then
+        If frmRestorData.rdbAttach.Checked = 0 Then
             frmRestorData.txtFileBackup.Enabled = True
             frmRestorData.cmbBackup.Enabled = True
             frmRestorData.txtFileData.Enabled = False
             frmRestorData.txtFileLog.Enabled = False
-            frmRestorData.cmbAttack.Enabled = False
+            frmRestorData.cmbAttach.Enabled = False
         Else
             frmRestorData.txtFileData.Enabled = True
             frmRestorData.txtFileLog.Enabled = True
-            frmRestorData.cmbAttack.Enabled = True
+            frmRestorData.cmbAttach.Enabled = True
             frmRestorData.txtFileBackup.Enabled = False
             frmRestorData.cmbBackup.Enabled = False
         End If
@@ -63,7 +63,7 @@ Public Class ClsRestorData
         End If
         frmRestorData.txtFileBackup.Text = FileName
     End Sub
-    Public Sub SelectFileAttack()
+    Public Sub SelectFileAttach()
         Dim FileName As String = ""
         If frmRestorData.ofdOpenFile.ShowDialog() = DialogResult.OK Then
             FileName = frmRestorData.ofdOpenFile.FileName
@@ -151,7 +151,7 @@ Public Class ClsRestorData
     ''' Shows its own error and returns False on failure. It returns False even if showing the
     ''' message throws.
     ''' </summary>
-    Private Function AttackData(ByVal DataName As String, ByVal PathMDF As String, ByVal PathLDF As String) As Boolean
+    Private Function AttachData(ByVal DataName As String, ByVal PathMDF As String, ByVal PathLDF As String) As Boolean
         Try
             ' Single quotes are doubled so paths containing apostrophes stay inside the N'...'
             ' literals.
@@ -163,10 +163,10 @@ Public Class ClsRestorData
             Try
                 MsgBox("Có lỗi khi thực hiện Attach Du lieu" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Information, "AttackData")
             Catch ex1 As Exception
-                AttackData = False
+                AttachData = False
                 Exit Function
             End Try
-            AttackData = False
+            AttachData = False
             Exit Function
         End Try
     End Function
@@ -225,10 +225,10 @@ Public Class ClsRestorData
                 strSQL = "EXEC sp_detach_db @dbname = 'ECUS5VNACCS'"
                 SQLExecuteSQL(strSQL)
             End If
-            ' The cursor must be freed here because CopyFile and AttackData report their own
+            ' The cursor must be freed here because CopyFile and AttachData report their own
             ' errors and do not throw.
-            If CopyFile() = False OrElse AttackData("ECUS5VNACCS", frmRestorData.txtPathData.Text & "\ECUS5VNACCS_data.mdf", frmRestorData.txtPathData.Text & "\ECUS5VNACCS_log.ldf") = False Then
-                If oldFiles IsNot Nothing Then AttackData("ECUS5VNACCS", oldFiles.Rows(0)(0), oldFiles.Rows(1)(0))
+            If CopyFile() = False OrElse AttachData("ECUS5VNACCS", frmRestorData.txtPathData.Text & "\ECUS5VNACCS_data.mdf", frmRestorData.txtPathData.Text & "\ECUS5VNACCS_log.ldf") = False Then
+                If oldFiles IsNot Nothing Then AttachData("ECUS5VNACCS", oldFiles.Rows(0)(0), oldFiles.Rows(1)(0))
                 myMouseFree(frmRestorData)
                 Exit Sub
             End If

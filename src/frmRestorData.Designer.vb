@@ -31,14 +31,14 @@ Partial Class frmRestorData
         Me.lblChuY = New System.Windows.Forms.Label
         Me.lblFileLuu = New System.Windows.Forms.Label
         Me.lblNhan = New System.Windows.Forms.Label
-        Me.cmbAttack = New System.Windows.Forms.Button
+        Me.cmbAttach = New System.Windows.Forms.Button
         Me.cmbBackup = New System.Windows.Forms.Button
         Me.txtMess = New System.Windows.Forms.TextBox
         Me.txtFileLog = New System.Windows.Forms.TextBox
         Me.txtFileData = New System.Windows.Forms.TextBox
         Me.txtFileBackup = New System.Windows.Forms.TextBox
         Me.txtPathData = New System.Windows.Forms.TextBox
-        Me.rdbAttack = New System.Windows.Forms.RadioButton
+        Me.rdbAttach = New System.Windows.Forms.RadioButton
         Me.rdbBackup = New System.Windows.Forms.RadioButton
         Me.ofdOpenFile = New System.Windows.Forms.OpenFileDialog
         Me.PictureBox1 = New System.Windows.Forms.PictureBox
@@ -63,7 +63,7 @@ Partial Class frmRestorData
         Me.GroupBox1.Controls.Add(Me.lblChuY)
         Me.GroupBox1.Controls.Add(Me.lblFileLuu)
         Me.GroupBox1.Controls.Add(Me.lblNhan)
-        Me.GroupBox1.Controls.Add(Me.cmbAttack)
+        Me.GroupBox1.Controls.Add(Me.cmbAttach)
         Me.GroupBox1.Controls.Add(Me.cmbBackup)
         Me.GroupBox1.Controls.Add(Me.txtMess)
         Me.GroupBox1.Location = New System.Drawing.Point(596, 22)
@@ -146,14 +146,14 @@ Partial Class frmRestorData
         Me.lblNhan.TabIndex = 9
         Me.lblNhan.Text = "Thư mục lưu dữ liệu"
         '
-        'cmbAttack
+        'cmbAttach
         '
-        Me.cmbAttack.Location = New System.Drawing.Point(419, 71)
-        Me.cmbAttack.Name = "cmbAttack"
-        Me.cmbAttack.Size = New System.Drawing.Size(69, 23)
-        Me.cmbAttack.TabIndex = 8
-        Me.cmbAttack.Text = "Chọn File..."
-        Me.cmbAttack.UseVisualStyleBackColor = True
+        Me.cmbAttach.Location = New System.Drawing.Point(419, 71)
+        Me.cmbAttach.Name = "cmbAttach"
+        Me.cmbAttach.Size = New System.Drawing.Size(69, 23)
+        Me.cmbAttach.TabIndex = 8
+        Me.cmbAttach.Text = "Chọn File..."
+        Me.cmbAttach.UseVisualStyleBackColor = True
         '
         'cmbBackup
         '
@@ -206,16 +206,16 @@ Partial Class frmRestorData
         Me.txtPathData.Size = New System.Drawing.Size(141, 20)
         Me.txtPathData.TabIndex = 2
         '
-        'rdbAttack
+        'rdbAttach
         '
-        Me.rdbAttack.AutoSize = True
-        Me.rdbAttack.BackColor = System.Drawing.Color.Transparent
-        Me.rdbAttack.Location = New System.Drawing.Point(31, 152)
-        Me.rdbAttack.Name = "rdbAttack"
-        Me.rdbAttack.Size = New System.Drawing.Size(14, 13)
-        Me.rdbAttack.TabIndex = 1
-        Me.rdbAttack.TabStop = True
-        Me.rdbAttack.UseVisualStyleBackColor = False
+        Me.rdbAttach.AutoSize = True
+        Me.rdbAttach.BackColor = System.Drawing.Color.Transparent
+        Me.rdbAttach.Location = New System.Drawing.Point(31, 152)
+        Me.rdbAttach.Name = "rdbAttach"
+        Me.rdbAttach.Size = New System.Drawing.Size(14, 13)
+        Me.rdbAttach.TabIndex = 1
+        Me.rdbAttach.TabStop = True
+        Me.rdbAttach.UseVisualStyleBackColor = False
         '
         'rdbBackup
         '
@@ -305,7 +305,7 @@ Partial Class frmRestorData
         Me.Controls.Add(Me.txtFileData)
         Me.Controls.Add(Me.txtFileLog)
         Me.Controls.Add(Me.rdbBackup)
-        Me.Controls.Add(Me.rdbAttack)
+        Me.Controls.Add(Me.rdbAttach)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.KeyPreview = True
@@ -327,12 +327,12 @@ Partial Class frmRestorData
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents txtFileBackup As System.Windows.Forms.TextBox
     Friend WithEvents txtPathData As System.Windows.Forms.TextBox
-    Friend WithEvents rdbAttack As System.Windows.Forms.RadioButton
+    Friend WithEvents rdbAttach As System.Windows.Forms.RadioButton
     Friend WithEvents rdbBackup As System.Windows.Forms.RadioButton
     Friend WithEvents txtMess As System.Windows.Forms.TextBox
     Friend WithEvents txtFileLog As System.Windows.Forms.TextBox
     Friend WithEvents txtFileData As System.Windows.Forms.TextBox
-    Friend WithEvents cmbAttack As System.Windows.Forms.Button
+    Friend WithEvents cmbAttach As System.Windows.Forms.Button
     Friend WithEvents cmbBackup As System.Windows.Forms.Button
     Friend WithEvents lblNhan As System.Windows.Forms.Label
     Friend WithEvents lblFileLuu As System.Windows.Forms.Label

@@ -19,12 +19,12 @@ Public Class frmRestorData
         objForm.rdbBackupCheck()
     End Sub
 
-    Private Sub rdbAttack_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbAttack.CheckedChanged
-        objForm.rdbAttackCheck()
+    Private Sub rdbAttach_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbAttach.CheckedChanged
+        objForm.rdbAttachCheck()
     End Sub
 
-    Private Sub cmbAttack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbAttack.Click
-        objForm.SelectFileAttack()
+    Private Sub cmbAttach_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbAttach.Click
+        objForm.SelectFileAttach()
     End Sub
 
     Private Sub cmbExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbExit.Click
@@ -45,7 +45,7 @@ Public Class frmRestorData
 
         ' Any other state, including neither radio being checked, falls through to restoring from
         ' the backup file.
-        If rdbAttack.Checked = True Then
+        If rdbAttach.Checked = True Then
             Call objForm.CreateData()
         Else
             Call objForm.RestoreFromFileBackup()
@@ -131,7 +131,7 @@ Public Class frmRestorData
             Exit Sub
         End If
 
-        If rdbAttack.Checked = True Then
+        If rdbAttach.Checked = True Then
             Call objForm.CreateData()
         Else
             Call objForm.RestoreFromFileBackup()

@@ -173,7 +173,7 @@ Public Class DatabaseTests
             app.Click(form.PictureBox1)
             Dim restore As Setup.frmRestorData = app.WaitForm("frmRestorData")
             Assert.Contains(FormatDateTime(crdate, DateFormat.GeneralDate), restore.txtMess.Text)
-            Driver.OnUi(restore, Sub() restore.rdbAttack.Checked = True)
+            Driver.OnUi(restore, Sub() restore.rdbAttach.Checked = True)
             Dim oldMdf As String = old & "\ECUS5VNACCS_data.mdf"
 
             ' A data file already in the folder without its log file: the attach fails, and the old
