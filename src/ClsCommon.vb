@@ -37,7 +37,7 @@ Public Class ClsCommon
             Throw ex
         End Try
     End Sub
-    Sub CreateEUCSConfig()
+    Sub CreateECUSConfig()
         Dim oXml As XmlDocument = New XmlDocument
         Dim xml As String = ""
         xml = xml & "<Root>"
@@ -101,7 +101,7 @@ Public Class ClsCommon
         If _
         Not Microsoft.VisualBasic.FileIO.FileSystem.FileExists(AppStartupPath + "\ECUS5VNACCS.CONFIG") Then
 
-            CreateEUCSConfig()
+            CreateECUSConfig()
         End If
     End Sub
 End Class

@@ -195,7 +195,7 @@ Public Class ClsDatabase
 
 #Region "Ham ho tro"
     'Set as Admin
-    Sub ExceuteAsAdmin(ByVal FileName As String)
+    Sub ExecuteAsAdmin(ByVal FileName As String)
         Try 'Set Adminsitrator ---------
             Dim proc As Process = Nothing
             Dim psi As New ProcessStartInfo("cmd.exe")

@@ -77,9 +77,9 @@ Public Class frmDatabase
     Public Sub RestoreFromFileBackup()
         Try
             ' The backup file is expected next to the executable.
-            Dim strPatchBackup As String = Application.StartupPath & "\ECUS5VNACCS_DB.bak"
-            If Not FileIO.FileSystem.FileExists(strPatchBackup) Then
-                MsgBox("Không tồn tại file SQL Back Up tại đường dẫn " & strPatchBackup, MsgBoxStyle.Information, "Thông báo")
+            Dim strPathBackup As String = Application.StartupPath & "\ECUS5VNACCS_DB.bak"
+            If Not FileIO.FileSystem.FileExists(strPathBackup) Then
+                MsgBox("Không tồn tại file SQL Back Up tại đường dẫn " & strPathBackup, MsgBoxStyle.Information, "Thông báo")
                 Exit Sub
             End If
             Dim tblCheck As DataTable = SQLOpenDataSet("SELECT * FROM SysDatabases WHERE name='ECUS5VNACCS'", "LIST_DB").Tables(0)
@@ -122,7 +122,7 @@ Public Class frmDatabase
             ' logical files in the chosen folder, and REPLACE overwrites any database with the
             ' same name.
             strSQL = "RESTORE DATABASE ECUS5VNACCS" & _
-            "    FROM DISK='" & Replace(Trim(strPatchBackup), "'", "''") & "'" & _
+            "    FROM DISK='" & Replace(Trim(strPathBackup), "'", "''") & "'" & _
             "    WITH FILE = 5,  " & _
             "   Move 'ECUS5VNACCS_Data' TO '" & Replace(Trim(txtPath.Text), "'", "''") & "\ECUS5VNACCS_Data.mdf'," & _
             "    Move 'ECUS5VNACCS_Log' TO '" & Replace(Trim(txtPath.Text), "'", "''") & "\ECUS5VNACCS_Log.ldf',  " & _
