@@ -162,7 +162,7 @@ Public Class ClsDatabase
             CreateFolder(My.Forms.frmDatabase.txtPath.Text)
             If System.IO.File.Exists(PathDataMDF) Then
                 Dim Answer As MsgBoxResult
-                Answer = MsgBox("Chú ý:" & vbCrLf & "Kiểm tra thấy thư mục:""" & My.Forms.frmDatabase.txtPath.Text & """ đã có file CSDL" & vbCrLf & "Bạn có muốn tạo mới CSDL từ file đã có trong thư mục """ & My.Forms.frmDatabase.txtPath.Text & """ không?" & Chr(13) & "Chọn [Yes] Để khôi phục CSDL" & Chr(13) & "Chọn [No] Để tạo mới CSDL " & Chr(13) & "Chọn [Cancel] Để bỏ qua thao tác", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + vbAbortRetryIgnore, "Thông báo")
+                Answer = MsgBox("Chú ý:" & vbCrLf & "Kiểm tra thấy thư mục:""" & My.Forms.frmDatabase.txtPath.Text & """ đã có file CSDL" & vbCrLf & "Bạn có muốn tạo mới CSDL từ file đã có trong thư mục """ & My.Forms.frmDatabase.txtPath.Text & """ không?" & Chr(13) & "Chọn [Yes] Để khôi phục CSDL" & Chr(13) & "Chọn [No] Để tạo mới CSDL " & Chr(13) & "Chọn [Cancel] Để bỏ qua thao tác", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Thông báo")
 
                 If Answer = vbNo Then
                     ' The server holds the files of the attached database open, so it lets them go first.

@@ -24,9 +24,8 @@ Public Class ClsRestorData
         IsECUSExist = CheckECUSExist()
     End Sub
     Public Sub rdbAttachCheck()
-        ' Checked = 0 holds when backup is unchecked. Both handlers enable the same set for the
-        ' same choice, so either may run on a change.
-        If frmRestorData.rdbBackup.Checked = 0 Then
+        ' Both handlers enable the same set for the same choice, so either may run on a change.
+        If frmRestorData.rdbBackup.Checked = False Then
             frmRestorData.txtFileBackup.Enabled = False
             frmRestorData.cmbBackup.Enabled = False
             frmRestorData.txtFileData.Enabled = True
@@ -41,7 +40,7 @@ Public Class ClsRestorData
         End If
     End Sub
     Public Sub rdbBackupCheck()
-        If frmRestorData.rdbAttach.Checked = 0 Then
+        If frmRestorData.rdbAttach.Checked = False Then
             frmRestorData.txtFileBackup.Enabled = True
             frmRestorData.cmbBackup.Enabled = True
             frmRestorData.txtFileData.Enabled = False

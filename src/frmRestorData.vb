@@ -38,8 +38,7 @@ Public Class frmRestorData
     Private Sub cmbOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbOk.Click
         ' Blank or whitespace-only input stops here, before either operation starts.
         If Trim(txtPathData.Text) = "" Then
-            ' 64 + 0 is the Information icon (64) with an OK-only button (0).
-            MsgBox("Thư mục sao lưu không được để trống", 64 + 0, "Thông báo")
+            MsgBox("Thư mục sao lưu không được để trống", MsgBoxStyle.Information, "Thông báo")
             Exit Sub
         End If
 
@@ -127,7 +126,7 @@ Public Class frmRestorData
     ''' </summary>
     Private Sub PictureBox4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox4.Click
         If Trim(txtPathData.Text) = "" Then
-            MsgBox("Thư mục sao lưu không được để trống", 64 + 0, "Thông báo")
+            MsgBox("Thư mục sao lưu không được để trống", MsgBoxStyle.Information, "Thông báo")
             Exit Sub
         End If
 
