@@ -41,7 +41,7 @@ Public Class ClsDatabase
                 aDr = aDtsTemp.Tables(0).Rows(0)
 
                 ErrorStr = "Cơ sở dữ liệu ECUS5VNACCS đã có" & vbCrLf
-                ErrorStr &= "Đã được tạo vào hồi:" & FormatDateTime(CDate(aDr("crdate")), DateFormat.GeneralDate) & vbCrLf
+                ErrorStr &= "Đã được tạo vào hồi:" & FormatDateTime(aDr("crdate"), DateFormat.GeneralDate) & vbCrLf
                 ErrorStr &= "Nếu thực hiện tạo lại CSDL ECUS5VNACCS thì toàn bộ dữ liệu cũ sẽ bị mất" & vbCrLf
                 ErrorStr &= "-Chọn nút Tạo mới CSDL ECUS5VNACCS  để tạo mới" & vbCrLf
                 ErrorStr &= "-Chọn nút Khôi phục CSDL ECUS5VNACCS  để khôi phục lại file dữ liệu đã có trong máy" & vbCrLf
@@ -155,8 +155,6 @@ Public Class ClsDatabase
     ''' bundled copies, and Cancel returns False. Otherwise both files are copied in fresh.
     ''' </summary>
     Private Function CopyFile() As Boolean
-        Dim result As Boolean = False
-
         Try
             'Tao thu muc
             CreateFolder(My.Forms.frmDatabase.txtPath.Text)
@@ -185,8 +183,7 @@ Public Class ClsDatabase
                 SetAsAdmin(PathDataLDF)
             End If
 
-            result = True
-            Return result
+            Return True
         Catch ex As Exception
             MsgBox("Có lỗi khi thực hiện Copy File." & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Information, "Thông báo")
         End Try
@@ -220,9 +217,8 @@ Public Class ClsDatabase
     ''' </summary>
     Sub SetAsAdmin(ByVal FileName As String)
         Try
-            Dim fileDirectory As String = FileName
             Dim userAccount As IdentityReference = New SecurityIdentifier(WellKnownSidType.ServiceSid, Nothing)
-            Dim dInfo As New DirectoryInfo(fileDirectory)
+            Dim dInfo As New DirectoryInfo(FileName)
             Dim dSecurity As New DirectorySecurity
             dSecurity.AddAccessRule(New FileSystemAccessRule(userAccount, FileSystemRights.FullControl, InheritanceFlags.ContainerInherit Or InheritanceFlags.ObjectInherit, PropagationFlags.None, AccessControlType.Allow))
             dSecurity.RemoveAccessRule(New FileSystemAccessRule(userAccount, FileSystemRights.DeleteSubdirectoriesAndFiles, InheritanceFlags.ContainerInherit Or InheritanceFlags.ObjectInherit, PropagationFlags.None, AccessControlType.Allow))

@@ -121,26 +121,22 @@ Public Class ClsRestorData
     ''' </summary>
     Private Function CopyFile() As Boolean
         CopyFile = False
-        Dim CoppyOK As Boolean = False
         Try
             CreateFolder(frmRestorData.txtPathData.Text)
             ' A chosen file that already sits at its target path is not copied; the other one still is.
             If UCase(frmRestorData.txtFileData.Text) = UCase(frmRestorData.txtPathData.Text & "\ECUS5VNACCS_data.mdf") Then
                 If UCase(frmRestorData.txtFileLog.Text) <> UCase(frmRestorData.txtPathData.Text & "\ECUS5VNACCS_log.LDF") Then File.Copy(frmRestorData.txtFileLog.Text, frmRestorData.txtPathData.Text & "\ECUS5VNACCS_log.LDF", True)
-                CoppyOK = True
-                CopyFile = CoppyOK
+                CopyFile = True
                 Exit Function
             End If
             If UCase(frmRestorData.txtFileLog.Text) = UCase(frmRestorData.txtPathData.Text & "\ECUS5VNACCS_log.LDF") Then
                 File.Copy(frmRestorData.txtFileData.Text, frmRestorData.txtPathData.Text & "\ECUS5VNACCS_data.mdf", True)
-                CoppyOK = True
-                CopyFile = CoppyOK
+                CopyFile = True
                 Exit Function
             End If
             File.Copy(frmRestorData.txtFileData.Text, frmRestorData.txtPathData.Text & "\ECUS5VNACCS_data.mdf", True)
             File.Copy(frmRestorData.txtFileLog.Text, frmRestorData.txtPathData.Text & "\ECUS5VNACCS_log.LDF", True)
-            CoppyOK = True
-            CopyFile = CoppyOK
+            CopyFile = True
         Catch ex As Exception
             MsgBox("Có lỗi khi thực hiện Coppy File" & vbCrLf & ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.Information, "Thông báo")
         End Try

@@ -91,7 +91,7 @@ Public Class frmDatabase
             ' A row means the database already exists. Its creation time from crdate is shown
             ' before the user confirms losing the old data.
             If tblCheck.Rows.Count > 0 Then
-                Dim result As DialogResult = MsgBox("Cơ sở dữ liệu ECUS5VNACCS đã tồn tại. Ðuợc tạo vào lúc " & FormatDateTime(CDate(tblCheck.Rows(0)("crdate")), DateFormat.GeneralDate) & vbNewLine & "Nếu thực hiện tạo lại CSDL ECUS5VNACCS thì toàn bộ dữ liệu cũ sẽ bị mất. Bạn có muốn thực hiện không", MsgBoxStyle.YesNo)
+                Dim result As DialogResult = MsgBox("Cơ sở dữ liệu ECUS5VNACCS đã tồn tại. Ðuợc tạo vào lúc " & FormatDateTime(tblCheck.Rows(0)("crdate"), DateFormat.GeneralDate) & vbNewLine & "Nếu thực hiện tạo lại CSDL ECUS5VNACCS thì toàn bộ dữ liệu cũ sẽ bị mất. Bạn có muốn thực hiện không", MsgBoxStyle.YesNo)
                 If result = Windows.Forms.DialogResult.No Then
                     Exit Sub
                 Else

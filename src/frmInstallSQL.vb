@@ -36,7 +36,7 @@ Public Class frmInstallSQL
                 lblStatus.ForeColor = Color.Red
                 Return
             End If
-            bgw_CaiSQL = New Global.System.ComponentModel.BackgroundWorker
+            bgw_CaiSQL = New BackgroundWorker
             AddHandler bgw_CaiSQL.DoWork, AddressOf bgw_CaiSQL_DoWork
             AddHandler bgw_CaiSQL.ProgressChanged, AddressOf bgw_CaiSQL_ProgressChanged
             AddHandler bgw_CaiSQL.RunWorkerCompleted, AddressOf bgw_CaiSQL_RunWorkerCompleted
@@ -130,7 +130,7 @@ Public Class frmInstallSQL
                 dlkSQLServer.DownloadFileAsync(New Uri("https://download.microsoft.com/download/0/4/B/04BE03CD-EAF3-4797-9D8D-2E08E316C998/SQLEXPR_x86_ENU.exe"), AppStartupPath & "\SQLEXPR_x86_SP2_R2.exe")
                 Return
             End If
-            bgw_CaiSQL = New Global.System.ComponentModel.BackgroundWorker
+            bgw_CaiSQL = New BackgroundWorker
             AddHandler bgw_CaiSQL.DoWork, AddressOf bgw_CaiSQL_DoWork
             AddHandler bgw_CaiSQL.ProgressChanged, AddressOf bgw_CaiSQL_ProgressChanged
             AddHandler bgw_CaiSQL.RunWorkerCompleted, AddressOf bgw_CaiSQL_RunWorkerCompleted

@@ -46,9 +46,6 @@ Module mdlSql
             glbConn.Open()
             Return True
         Catch ex As Exception
-            Try
-            Catch ex1 As Exception
-            End Try
             ' Any failure yields False with no message, so callers must check the result before
             ' querying.
             Return False
@@ -113,9 +110,6 @@ Module mdlSql
             ' Execute the command
             glbCommand.ExecuteNonQuery()
         Catch ex As Exception
-            Try
-            Catch ex1 As Exception
-            End Try
             Throw ex
         End Try
     End Sub
